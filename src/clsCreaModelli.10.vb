@@ -5,8 +5,8 @@ Partial Public Class clsCreaModelli
 
 
     ''' <summary>
-    ''' Writes Dato(1) to Dato(127) onto the INTRA-2 Quater annex template and saves it; Dato(0) is
-    ''' never read, so the array needs at least 128 elements.
+    ''' Writes Dato(1) to Dato(126) and the total Dato(130) onto the INTRA-2 Quater annex template and
+    ''' saves it; Dato(0) is never read, so the array needs at least 131 elements.
     ''' </summary>
     Public Sub CreaIntra2Allegato4(ByVal Dato() As String)
         ' Any runtime error, including an index past the end of Dato, jumps to L0, where the
@@ -208,8 +208,8 @@ Partial Public Class clsCreaModelli
         pdfapp.ShowTextAt(786, Riga, Dato(126))
 
         Riga = Riga + 23
-        ' Dato(127) is a single value at y=449, under the fourth detail column.
-        pdfapp.ShowTextAt(222, Riga, Dato(127))
+        ' Dato(130), the total, is a single value at y=449, under the fourth detail column.
+        pdfapp.ShowTextAt(222, Riga, Dato(130))
 
         ' Reached also after resumed errors, so a file can be saved with some fields missing.
         SalvaFile(pdfapp)

@@ -11,6 +11,7 @@ Partial Public Class clsCreaModelli
     Dim PathModelli As String = ""
     Dim FrmL As New frmLista
     Dim frmProg As New frmProgresso
+    Dim Base As ADODB.Connection
     ''' <summary>
     ''' Returns True only when all ten blank templates are present in Pathm. The first missing file
     ''' stops the checks and leaves the result False.
@@ -78,5 +79,28 @@ errlbl:
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - ControllaEsistenzaModelli", False) <> "N" Then
             Resume Next
         End If
+    End Function
+
+    ''' <summary>
+    ''' Opens Base on the ODBC connection string Connessione.
+    ''' </summary>
+    Private Sub ApriDataBase(ByVal Connessione As String)
+        On Error GoTo errlbl
+        Base = New ADODB.Connection
+        Base.Open(Connessione)
+        Exit Sub
+errlbl:
+        If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - ApriDataBase", False) <> "N" Then
+            Resume Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Returns the text of Valore right-aligned in Lunghezza characters, padded with spaces on the
+    ''' left; a null gives only spaces and a longer text is kept whole.
+    ''' </summary>
+    Private Function FormattaADestra(ByVal Valore As Object, ByVal Lunghezza As Short) As String
+        If IsDBNull(Valore) Then Valore = ""
+        FormattaADestra = CStr(Valore).PadLeft(Lunghezza)
     End Function
 End Class
