@@ -22,7 +22,7 @@ Public Class PDFDocument4
     Private Pagina As PdfPageBuilder
     Private AltezzaPagina As Double
     Private Dimensione As Double = 10
-    Private Fonts As New List(Of String)
+    Private NumeroFont As Integer
 
     ''' <summary>
     ''' Keeps the licence name and key; this stand-in checks nothing.
@@ -61,8 +61,8 @@ Public Class PDFDocument4
     Public Function AddFont(ByVal Nome As String, Optional ByVal Grassetto As Boolean = False, Optional ByVal Corsivo As Boolean = False,
                             Optional ByVal Sottolineato As Boolean = False, Optional ByVal Barrato As Boolean = False,
                             Optional ByVal Charset As fontCharset = fontCharset.fcDefault) As Integer
-        Fonts.Add(Nome)
-        Return Fonts.Count
+        NumeroFont = NumeroFont + 1
+        Return NumeroFont
     End Function
 
     ''' <summary>
