@@ -38,7 +38,7 @@ Module Ambiente
     End Function
 
     ''' <summary>
-    ''' The text of each page of a PDF.
+    ''' The pages of a PDF, to read their text back.
     ''' </summary>
     Public Function Pagine(ByVal NomeFile As String) As List(Of Page)
         Return PdfDocument.Open(NomeFile).GetPages().ToList()
