@@ -1379,8 +1379,8 @@ Partial Public Class clsCreaModelli
                 MsgBox("Nessun dato trovato", vbInformation, "Controllo:")
 
         End Select
-' Every normal exit, including the early ones, passes through here and closes the connection
-' opened at the start.
+' Every normal exit, including the early ones, and a stop on "N" in ERR_Comando pass through here
+' and close the connection opened at the start.
 ESCI:   Base.Close()
         Base = Nothing
 
@@ -1391,12 +1391,16 @@ ESCI:   Base.Close()
 
 ERR_Comando:
         ' Any answer other than "N" resumes at the statement after the one that failed. On "N" the
-        ' cursor is reset and the function returns whatever value it last held.
+        ' cursor is reset and the function goes on at ESCI, which closes the connection, and
+        ' returns whatever value it last held. An error at ESCI is then skipped, so it can't ask
+        ' again.
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - InizioStampa", False) <> "N" Then
             Resume Next
         End If
 
         Cursor.Current = Cursors.Default
+        On Error Resume Next
+        Resume ESCI
 
     End Function
 

@@ -70,15 +70,15 @@ Partial Public Class clsCreaModelli
         frmProg.Close()
         frmProg.Dispose()
         Cursor.Current = System.Windows.Forms.Cursors.Default
-        MsgBox("Il file pdf è stato salvato nella cartella " & NomeFile & ".", vbInformation, "Creazione file ultimata")
+        If File.Exists(NomeFile) Then MsgBox("Il file pdf è stato salvato nella cartella " & NomeFile & ".", vbInformation, "Creazione file ultimata")
 
 
         Exit Sub
 
 errStampa:
         ' Any answer other than "N" resumes at the statement after the failing one, so the rest of
-        ' the method still runs, including the save and the final message. On "N" only the cursor
-        ' is reset and the method ends.
+        ' the method still runs, including the save; the final message shows only if the file was
+        ' written. On "N" only the cursor is reset and the method ends.
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - StampaDefinitivamente", False) <> "N" Then
             Resume Next
         End If
