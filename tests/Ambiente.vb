@@ -55,13 +55,12 @@ End Module
 
 ''' <summary>
 ''' Answers the library's modal windows as a person would: picks DataScelta in frmData and presses
-''' OK, and notes every message box ("caption|text") before pressing Risposta (or OK).
+''' OK, and notes every message box ("caption|text") before pressing its first button (Yes or OK).
 ''' </summary>
 Public Class Risposte
     Implements IDisposable
 
     Public DataScelta As Date = #3/31/2026#
-    Public Risposta As DialogResult = DialogResult.Yes
     Public Messaggi As New List(Of String)
     Private WithEvents Orologio As New Timer With {.Interval = 100, .Enabled = True}
     Private Viste As New HashSet(Of Form)
@@ -74,10 +73,7 @@ Public Class Risposte
                 CType(F.AcceptButton, Button).PerformClick()
             ElseIf F.GetType().Name = "MessageBoxForm" Then
                 Messaggi.Add(F.Text & "|" & CStr(Campo(F, "msgbox_text")))
-                Dim Tasti = CType(Campo(F, "buttons"), Button()).Where(Function(B) B IsNot Nothing)
-                Dim Tasto = Tasti.FirstOrDefault(Function(B) B.DialogResult = Risposta)
-                If Tasto Is Nothing Then Tasto = Tasti.First()
-                Tasto.PerformClick()
+                CType(Campo(F, "buttons"), Button()).First(Function(B) B IsNot Nothing).PerformClick()
             End If
         Next
     End Sub
