@@ -1,7 +1,7 @@
 Imports PDFCreatorPilotLib
 Imports ADODB
 Imports System.Windows.Forms
-Imports ZallaFenGestioneErrore
+Imports ZallaFen.basGestioneErrore
 
 
 Partial Public Class clsCreaModelli
