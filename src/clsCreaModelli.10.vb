@@ -9,9 +9,9 @@ Partial Public Class clsCreaModelli
     ''' saves it; Dato(0) is never read, so the array needs at least 131 elements.
     ''' </summary>
     Public Sub CreaIntra2Allegato4(ByVal Dato() As String)
-        ' Any runtime error, including an index past the end of Dato, jumps to L0, where the
+        ' Any runtime error, including an index past the end of Dato, jumps to errStampa, where the
         ' handler may resume at the statement after the failing one.
-        On Error GoTo L0
+        On Error GoTo errStampa
 
         Dim Riga As Short = 765
         Dim Colonna As Short = 805
@@ -215,7 +215,7 @@ Partial Public Class clsCreaModelli
         SalvaFile(pdfapp)
 
         Exit Sub
-L0:
+errStampa:
         ' Any answer other than "N" resumes after the failing statement; "N" falls through, so
         ' nothing is saved.
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - CreaIntra2Allegato4", False) <> "N" Then

@@ -9,9 +9,9 @@ Partial Public Class clsCreaModelli
     ''' page total of statistical value and 138 is the count of data filled in.
     ''' </summary>
     Public Sub CreaIntra1Allegato3(ByVal Dato() As String)
-        ' Any runtime error jumps to L0. Depending on the handler's answer, execution resumes at
+        ' Any runtime error jumps to errStampa. Depending on the handler's answer, execution resumes at
         ' the statement after the one that failed, so a single bad field does not stop the page.
-        On Error GoTo L0
+        On Error GoTo errStampa
         Dim Doc As New PDFDocument4
         ' Dato(17) is the first row's progressive number. When it is Nothing or empty, no page is
         ' produced and SalvaFile is never called.
@@ -26,11 +26,10 @@ Partial Public Class clsCreaModelli
         ' The file name is appended after a backslash, so PathModelli must name the folder without
         ' a trailing separator.
         Doc.Open(PathModelli & "\Allegato 3 Mod. INTRA-1 Ter.pdf")
-        Dim FontArial As Integer
-        ' The font actually loaded is Lucida Console, a fixed-width face, used at 8 points for
-        ' every field.
-        FontArial = Doc.AddFont("Lucida Console")
-        Doc.UseFont(FontArial, 8)
+        Dim IndFont As Integer
+        ' Lucida Console is a fixed-width face, used at 8 points for every field.
+        IndFont = Doc.AddFont("Lucida Console")
+        Doc.UseFont(IndFont, 8)
         Dim RigaV As Short
         Dim RigaO As Short
         RigaV = 139
@@ -342,7 +341,7 @@ Partial Public Class clsCreaModelli
         SalvaFile(Doc)
         ' This exit keeps a successful run from falling into the error handler.
         Exit Sub
-L0:
+errStampa:
         ' Resume Next continues after the failing statement, so later fields and SalvaFile still
         ' run. Only an "N" answer ends the method here.
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - CreaIntra1Allegato3", False) <> "N" Then Resume Next

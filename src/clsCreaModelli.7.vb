@@ -13,10 +13,10 @@ Partial Public Class clsCreaModelli
     ''' </summary>
     Public Sub CreaIntra1Allegato6(ByVal Dato() As String)
 
-        On Error GoTo Precedente
+        On Error GoTo errStampa
 
         Dim FontId As Integer
-        Dim Qta As Short
+        Dim Colonna As Short
         Dim Riga As Short
 
         Dim Modello As New PDFDocument4Class
@@ -61,32 +61,32 @@ Partial Public Class clsCreaModelli
 
         ' 6 A  7 A   8 A   9 B   10 B  11 B  12 C  13  C  14 C 15 D  16 D N 16
 
-        Qta = 521
+        Colonna = 521
 
         ' Columns Dato(6) to Dato(12) step 13 points, from x 521 to 599. Dato(13) to Dato(16) step
         ' 14, from 613 to 655.
-        Modello.ShowTextAt(Qta, Riga, Dato(6))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(7))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(8))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(9))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(10))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(11))
-        Qta = Qta + 13
-        Modello.ShowTextAt(Qta, Riga, Dato(12))
+        Modello.ShowTextAt(Colonna, Riga, Dato(6))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(7))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(8))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(9))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(10))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(11))
+        Colonna = Colonna + 13
+        Modello.ShowTextAt(Colonna, Riga, Dato(12))
         'A
-        Qta = Qta + 14
-        Modello.ShowTextAt(Qta, Riga, Dato(13))
-        Qta = Qta + 14
-        Modello.ShowTextAt(Qta, Riga, Dato(14))
-        Qta = Qta + 14
-        Modello.ShowTextAt(Qta, Riga, Dato(15))
-        Qta = Qta + 14
-        Modello.ShowTextAt(Qta, Riga, Dato(16))
+        Colonna = Colonna + 14
+        Modello.ShowTextAt(Colonna, Riga, Dato(13))
+        Colonna = Colonna + 14
+        Modello.ShowTextAt(Colonna, Riga, Dato(14))
+        Colonna = Colonna + 14
+        Modello.ShowTextAt(Colonna, Riga, Dato(15))
+        Colonna = Colonna + 14
+        Modello.ShowTextAt(Colonna, Riga, Dato(16))
         'B 
 
         Riga = 250
@@ -193,7 +193,7 @@ Partial Public Class clsCreaModelli
 
         Exit Sub
 
-Precedente:
+errStampa:
         ' Unless the handler answers "N", execution resumes after the failing statement. A bad
         ' field is then left out and the rest of the form is still saved.
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - CreaIntra1Allegato6", False) <> "N" Then
@@ -205,7 +205,7 @@ Precedente:
     End Sub
     Public Sub CreaIntra2Allegato1(ByVal Dato() As String)
 
-        On Error GoTo Precedente
+        On Error GoTo errStampa
 
         Dim FontId As Integer
 
@@ -281,7 +281,7 @@ Precedente:
 
         Exit Sub
 
-Precedente:
+errStampa:
         If GestioneERRORE(Err.Number, Err.Description, "DLLStampaModello - CreaIntra2Allegato1", False) <> "N" Then
             Resume Next
         End If

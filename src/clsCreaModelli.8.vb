@@ -12,11 +12,11 @@ Partial Public Class clsCreaModelli
     ''' (row - 1), so row 10 starts at 161. Field 177 is the total.
     ''' </summary>
     Public Sub CreaIntra2Allegato2(ByVal Dato() As String)
-        ' Any runtime error jumps to L0, including an index past the end of a short Dato array.
+        ' Any runtime error jumps to errStampa, including an index past the end of a short Dato array.
         ' Depending on GestioneERRORE, execution either resumes at the next statement or ends the
         ' sub without saving.
-        On Error GoTo L0
-        Dim idxHeight As Integer
+        On Error GoTo errStampa
+        Dim IndFont As Integer
         Dim pdf4 As New PDFDocument4
 
         'Con Periodicità e Mese progressivo Mese anno Riferimento dal e Riferimento al
@@ -46,8 +46,8 @@ Partial Public Class clsCreaModelli
         ' AddFont returns the font index that UseFont takes. Size 8 then applies to every
         ' ShowTextAt call that follows. Lucida Console is monospaced, so each character takes the
         ' same width inside its box.
-        idxHeight = pdf4.AddFont("Lucida Console", False, False, False, False, fontCharset.fcDefault)
-        pdf4.UseFont(idxHeight, 8)
+        IndFont = pdf4.AddFont("Lucida Console", False, False, False, False, fontCharset.fcDefault)
+        pdf4.UseFont(IndFont, 8)
 
         'riga 0
         Dim base0 As Short = 150
@@ -327,7 +327,7 @@ Partial Public Class clsCreaModelli
         ' Resume Next.
         SalvaFile(pdf4)
         Exit Sub
-L0:
+errStampa:
 
         ' Any answer other than "N" resumes after the failing statement, so only that field is
         ' lost and the file is still saved. "N" falls through and ends the sub without calling
