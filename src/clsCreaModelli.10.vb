@@ -13,9 +13,8 @@ Partial Public Class clsCreaModelli
         ' handler may resume at the statement after the failing one.
         On Error GoTo errStampa
 
-        Dim Riga As Short = 765
-        Dim Colonna As Short = 805
-        Dim i As Short
+        Dim Riga As Short
+        Dim Colonna As Short
         Dim pdfapp As New PDFCreatorPilotLib.PDFDocument4
         Dim pdfFont As Integer
 

@@ -286,7 +286,6 @@ errGest:
             StrTmp1 = Replace(StrTmp1, "\", "")
             StrTmp1 = Replace(StrTmp1, ":", "")
             StrTmp1 = Replace(StrTmp1, ".", "")
-            StrTmp1 = Replace(StrTmp1, ".", "")
             StrTmp1 = Replace(StrTmp1, " ", "")
             StrTmp1 = Trim(StrTmp1) & "PDF00.pdf"
             StrTmp1 = StrTmp & "\" & StrTmp1

@@ -131,7 +131,7 @@ errStampa:
         ' exactly.
         PDFM.Open(PathModelli & "\Allegato 1 Mod. INTRA-1.pdf", "")
 
-        IndFont = PDFM.AddFont(FONT, False, False, False, False, 1)
+        IndFont = PDFM.AddFont(FONT, False, False, False, False, PDFCreatorPilotLib.fontCharset.DEFAULT_CHARSET)
         ' Every field is drawn at size 8 in this font, and the X positions below are matched to
         ' it. A larger size or a wider font would run text past its boxes.
         PDFM.UseFont(IndFont, 8)
@@ -232,7 +232,7 @@ errStampa:
         PDFM.SetLicenseData("YOUR_LICENSE_NAME", "YOUR_LICENSE_KEY")
         PDFM.Open(PathModelli & "\Allegato 2 Mod. INTRA-1 Bis.pdf", "")
 
-        IndFont = PDFM.AddFont(FONT, False, False, False, False, 1)
+        IndFont = PDFM.AddFont(FONT, False, False, False, False, PDFCreatorPilotLib.fontCharset.DEFAULT_CHARSET)
         PDFM.UseFont(IndFont, 8)
 
         Y = 153

@@ -13,7 +13,6 @@ Partial Public Class clsCreaModelli
 
         Dim PDFDOC As New PDFCreatorPilotLib.PDFDocument4
         Dim sFont1 As Integer
-        Dim FilePDF As String
         ' Dato(17) is the first row's model number; if it is Nothing or empty, no PDF is opened or
         ' saved.
         If IsNothing(Dato(17)) = True Then
@@ -32,7 +31,7 @@ Partial Public Class clsCreaModelli
         PDFDOC.Open(PathModelli & "\" & "Allegato 4 Mod. INTRA-1 Quater.pdf", "")
         ' Lucida Console at size 8 is monospaced, so each character takes the same width inside
         ' the template's boxes.
-        sFont1 = PDFDOC.AddFont("Lucida Console", False, False, False, False, 1)
+        sFont1 = PDFDOC.AddFont("Lucida Console", False, False, False, False, PDFCreatorPilotLib.fontCharset.DEFAULT_CHARSET)
         PDFDOC.UseFont(sFont1, 8)
         'INTESTAZIONE
         Dim sY As Short

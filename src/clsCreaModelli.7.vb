@@ -36,7 +36,7 @@ Partial Public Class clsCreaModelli
         Modello.SetLicenseData("Studio Esempio", "YOUR-LICENSE-KEY")
         Modello.Open(PathModelli & "\Allegato 13 Mod. INTRA-1 Sexies.pdf", "")
 
-        FontId = Modello.AddFont("Lucida Console", False, False, False, False, CType(1, fontCharset))
+        FontId = Modello.AddFont("Lucida Console", False, False, False, False, fontCharset.DEFAULT_CHARSET)
         Modello.UseFont(FontId, 8)
         ' INIZIO
 
@@ -232,7 +232,7 @@ errStampa:
         Modello.SetLicenseData("Studio Esempio", "YOUR-LICENSE-KEY")
         Modello.Open(PathModelli & "\Allegato 6 Mod. INTRA-2.pdf", "")
 
-        FontId = Modello.AddFont("Lucida Console", False, False, False, False, CType(1, fontCharset))
+        FontId = Modello.AddFont("Lucida Console", False, False, False, False, fontCharset.DEFAULT_CHARSET)
         Modello.UseFont(FontId, 8)
 
 

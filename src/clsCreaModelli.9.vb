@@ -24,7 +24,7 @@ Partial Public Class clsCreaModelli
         myPDFCreatorPilot.Open(PathModelli & "\Allegato 8 Mod. INTRA-2 Ter.pdf", "")
         ' A monospaced font at size 8 gives every character the same width. The fixed X positions
         ' rely on this to keep text inside the printed boxes.
-        nfont = myPDFCreatorPilot.AddFont("Lucida Console", 0, 0, 0, 0, 1)
+        nfont = myPDFCreatorPilot.AddFont("Lucida Console", False, False, False, False, fontCharset.DEFAULT_CHARSET)
         myPDFCreatorPilot.UseFont(nfont, 8)
 
 
