@@ -103,4 +103,91 @@ errlbl:
         If IsDBNull(Valore) Then Valore = ""
         FormattaADestra = CStr(Valore).PadLeft(Lunghezza)
     End Function
+
+    ''' <summary>
+    ''' StrTmp must name an existing folder, and FrmL and frmProg must be set before this is called.
+    ''' </summary>
+    Private Sub SalvaFile(ByVal FileP As PDFCreatorPilotLib.PDFDocument4)
+        Dim StrTmp1 As String
+        Dim x As New ListViewItem
+        Dim SubItem1 As New ListViewItem.ListViewSubItem
+
+        StrTmp1 = ""
+        Try
+            ' Now is converted with the current culture, and removing / \ : . and spaces leaves
+            ' only digits. For example, "25/03/2024 14:05:09" becomes "25032024140509PDF00.pdf".
+            ' Two saves in the same second get the same name.
+            StrTmp1 = Now
+            StrTmp1 = Replace(StrTmp1, "/", "")
+            StrTmp1 = Replace(StrTmp1, "\", "")
+            StrTmp1 = Replace(StrTmp1, ":", "")
+            StrTmp1 = Replace(StrTmp1, ".", "")
+            StrTmp1 = Replace(StrTmp1, " ", "")
+            StrTmp1 = Trim(StrTmp1) & "PDF00.pdf"
+            StrTmp1 = StrTmp & "\" & StrTmp1
+            ' An existing file with that name is deleted first. If deletion fails, the message is
+            ' shown and the save is still tried.
+            If File.Exists(StrTmp1) = True Then
+                Try
+                    Kill(StrTmp1)
+                Catch ex As Exception
+                    System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "SalvaFile")
+                End Try
+            End If
+
+            FileP.SaveToFile(StrTmp1, False)
+            x.Text = StrTmp1
+            ' The count taken before the add gives 000 for the first item, then 001 and so on.
+            ' Zero padding keeps the text sort in numeric order.
+            SubItem1.Text = Format(FrmL.lstvLista.Items.Count, "000")
+            x.SubItems.Add(SubItem1)
+            FrmL.lstvLista.Items.Add(x)
+
+            ' Blocks this thread until the saved file is visible on disk, then refreshes the
+            ' progress form and waits one second.
+            While File.Exists(StrTmp1) = False
+            End While
+            frmProg.Refresh()
+            Threading.Thread.Sleep(1000)
+
+        Catch ex As Exception
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+            MsgBox(ex.Message, MsgBoxStyle.Information, "SalvaFile")
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows frmData modally and returns when it closes. Nothing is read back from it.
+    ''' </summary>
+    Private Sub ChiediData()
+
+        Dim F As New frmData
+        F.ShowDialog()
+
+    End Sub
+
+
+
+
+    ''' <summary>
+    ''' Empties DatoS(Da) to DatoS(L - 1), so L is exclusive. Da = 17 with L = 168 clears 17 to 167.
+    ''' When L &lt;= Da, nothing changes. An index out of range ends the loop silently, and the
+    ''' cells already cleared stay empty. The caller's array changes because arrays are references.
+    ''' </summary>
+    Private Sub SvuotaCampi(ByVal DatoS() As String, ByVal Da As Short, ByVal L As Short)
+
+        Try
+            Dim I As Short
+            For I = Da To L - 1
+                DatoS(I) = ""
+            Next
+
+        Catch ex As Exception
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+
+        End Try
+
+    End Sub
 End Class
