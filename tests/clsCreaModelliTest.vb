@@ -1,8 +1,8 @@
 Imports DllModelli2022
 
 ''' <summary>
-''' The library's jobs run as a caller runs them: IniziaStampa, then StampaDefinitivamente, with the
-''' modal windows answered by Risposte and the merged PDF read back.
+''' IniziaStampa, then StampaDefinitivamente, run as a caller runs them, with the modal windows
+''' answered by Risposte and the merged PDF read back.
 ''' </summary>
 Public Class clsCreaModelliTest
 
